@@ -206,7 +206,7 @@ Public Class ConnectTahoe
                 ' The code is copied into this class's field before ConnectClose so that
                 ' GetLastError can still report it. Error 2 leaves the connection open. Every
                 ' other failure closes it.
-                ErrorCode = ServerClass.ErrorCode()
+                ErrorCode = ServerClass.ErrorCode
                 If ErrorCode <> 2 Then
                     ServerClass.ConnectClose()
                 End If
@@ -217,7 +217,7 @@ Public Class ConnectTahoe
                 bReturn = True
             Else
                 bReturn = False
-                ErrorCode = ServerClass.ErrorCode()
+                ErrorCode = ServerClass.ErrorCode
                 If ErrorCode <> 2 Then
                     ServerClass.ConnectClose()
                 End If
@@ -469,7 +469,7 @@ FuncError:
     ' Disconnect Web Service
     Public Sub ConnectClose()
         Dim nRet As Integer
-        nRet = ServerClass.ConnectClose()
+        ServerClass.ConnectClose()
         ' After this, every wrapper except GetLastError and GetLastMessage throws until
         ' ConnectOpen is called again.
         ServerClass = Nothing
@@ -524,7 +524,7 @@ FuncError:
         ElseIf ServerClass.HostName = "" Then
             GetLastMessage = ""
         Else
-            GetLastMessage = ServerClass.ErrorDescription()
+            GetLastMessage = ServerClass.ErrorDescription
         End If
     End Function
 

@@ -448,4 +448,72 @@ Namespace ScandAllConnService
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webSendSignalCompletedEventHandler(ByVal sender As Object, ByVal e As webSendSignalCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webSendFunctionLevelCompletedEventHandler(ByVal sender As Object, ByVal e As webSendFunctionLevelCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webFolderExistCompletedEventHandler(ByVal sender As Object, ByVal e As webFolderExistCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webFileStatusCompletedEventHandler(ByVal sender As Object, ByVal e As webFileStatusCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webGetFileCheckOutByCompletedEventHandler(ByVal sender As Object, ByVal e As webGetFileCheckOutByCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webCheckInCompletedEventHandler(ByVal sender As Object, ByVal e As webCheckInCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webCheckOutCompletedEventHandler(ByVal sender As Object, ByVal e As webCheckOutCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub PublishCompletedEventHandler(ByVal sender As Object, ByVal e As PublishCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webAddFileCompletedEventHandler(ByVal sender As Object, ByVal e As webAddFileCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webSendDataCompletedEventHandler(ByVal sender As Object, ByVal e As webSendDataCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webAddFile2CompletedEventHandler(ByVal sender As Object, ByVal e As webAddFile2CompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub AddFilePropertyCompletedEventHandler(ByVal sender As Object, ByVal e As AddFilePropertyCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webGetFieldListCompletedEventHandler(ByVal sender As Object, ByVal e As webGetFieldListCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webGetVersionIDCompletedEventHandler(ByVal sender As Object, ByVal e As webGetVersionIDCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webDeleteVersionsCompletedEventHandler(ByVal sender As Object, ByVal e As webDeleteVersionsCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webPersonalPathCompletedEventHandler(ByVal sender As Object, ByVal e As webPersonalPathCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub webGetLoginUserCompletedEventHandler(ByVal sender As Object, ByVal e As webGetLoginUserCompletedEventArgs)
+    
 End Namespace

@@ -487,4 +487,21 @@ Namespace UserGrpService
         End Property
     End Class
     
+    ''' <summary>
+    ''' Client for the UserGroup SOAP endpoint. The caller sets Url to the web's UserGroup.asmx before a call.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
+     System.Diagnostics.DebuggerStepThroughAttribute(),  _
+     System.ComponentModel.DesignerCategoryAttribute("code"),  _
+     System.Web.Services.WebServiceBindingAttribute(Name:="UserGroupSoap", [Namespace]:="http://schemas.microsoft.com/sharepoint/soap/directory/")>  _
+    Public Class UserGroup
+        Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
+
+        <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://schemas.microsoft.com/sharepoint/soap/directory/GetAllUserCollectionFromWeb", RequestNamespace:="http://schemas.microsoft.com/sharepoint/soap/directory/", ResponseNamespace:="http://schemas.microsoft.com/sharepoint/soap/directory/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
+        Public Function GetAllUserCollectionFromWeb() As System.Xml.XmlNode
+            Dim results() As Object = Me.Invoke("GetAllUserCollectionFromWeb", New Object(-1) {})
+            Return CType(results(0),System.Xml.XmlNode)
+        End Function
+    End Class
+
 End Namespace

@@ -335,4 +335,20 @@ Namespace UserProfileService
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetUserProfileByIndexCompletedEventHandler(ByVal sender As Object, ByVal e As GetUserProfileByIndexCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetUserProfileByNameCompletedEventHandler(ByVal sender As Object, ByVal e As GetUserProfileByNameCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetUserProfileByGuidCompletedEventHandler(ByVal sender As Object, ByVal e As GetUserProfileByGuidCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
+    Public Delegate Sub GetUserProfileSchemaCompletedEventHandler(ByVal sender As Object, ByVal e As GetUserProfileSchemaCompletedEventArgs)
+    
 End Namespace
