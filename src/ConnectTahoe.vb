@@ -147,7 +147,7 @@ Public Class ConnectTahoe
     Public Function GetLastError() As Integer
         Dim nLastError As Integer
         If ServerClass Is Nothing Then
-            ErrorCode = 1007
+            nLastError = 1007
         ElseIf ServerClass.HostName = "" Then
             If ErrorCode <> 0 Then
                 nLastError = ErrorCode

@@ -158,7 +158,6 @@ Friend Class ServerClass
             End Try
         End If
         LogOut("ConnectOpen-99: Err.Number=" & Err.Number & ", Err.Description=" & Err.Description)
-        ErrorCode = 1002
     End Function
 
     Public Sub ConnectClose()
