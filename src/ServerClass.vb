@@ -138,14 +138,14 @@ Friend Class ServerClass
                 If serverFuncLevel < clientFunctLevel Then
                     nRet = False
                     m_serConnectService = Nothing
-                    Err.Description = "Web Service is lower function-level."
+                    ErrorDescription = "Web Service is lower function-level."
                     ErrorCode = 1012
                 End If
             Catch
+                ErrorDescription = Err.Description
                 LogOut("ConnectOpen-06: Err.Number=" & Err.Number & ", Err.Description=" & Err.Description)
                 nRet = False
                 m_serConnectService = Nothing
-                ErrorDescription = Err.Description
                 ErrorCode = 1012
             Finally
                 ' On any failure the service proxy is dropped, so bConnected and the proxy
