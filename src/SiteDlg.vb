@@ -207,13 +207,13 @@ LocalErrorHandler:
         adate = asAreasService.GetWeb(".")
 
         'services folder
-        node = New TreeNode(adate.Attributes.Item("Title").Value, 1, 1)
+        node = New TreeNode(adate.Attributes.ItemOf("Title").Value, 1, 1)
         node.Tag = Me.ServerClass.MakeUrlHost() & "/"
         node.ToolTipText = "/"
         nodParent.Nodes.Add(node)
         nodSubParent = New TreeNode("", 0, 0)
         ' The placeholder carries the web URL that AddSubAreas2 uses as its Webs endpoint.
-        nodSubParent.Tag = adate.Attributes.Item("Url").Value
+        nodSubParent.Tag = adate.Attributes.ItemOf("Url").Value
         node.Nodes.Add(nodSubParent)
 
         Return True
@@ -291,8 +291,8 @@ LocalErrorHandler:
         Dim j As Integer
         Dim stSubUrl As String
         For j = 0 To xmlNodeList.ChildNodes.Count - 1
-            nodSub = New TreeNode(xmlNodeList.ChildNodes.Item(j).Attributes.Item("Title").Value, 1, 1)
-            stSubUrl = xmlNodeList.ChildNodes.Item(j).Attributes.Item("Url").Value
+            nodSub = New TreeNode(xmlNodeList.ChildNodes.Item(j).Attributes.ItemOf("Title").Value, 1, 1)
+            stSubUrl = xmlNodeList.ChildNodes.Item(j).Attributes.ItemOf("Url").Value
             nodSub.Tag = stSubUrl
             nodSub.ToolTipText = stSubUrl
 
@@ -387,8 +387,8 @@ L0:
         xmlNodeList2 = webs.SelectNodes("*")
         Dim X
         For Each xmlNode2 In xmlNodeList2
-            nodSub = New TreeNode(xmlNode2.Attributes.Item("ows_SiteTitle").Value, 2, 2)
-            vURL = xmlNode2.Attributes.Item("ows_SiteURL").Value
+            nodSub = New TreeNode(xmlNode2.Attributes.ItemOf("ows_SiteTitle").Value, 2, 2)
+            vURL = xmlNode2.Attributes.ItemOf("ows_SiteURL").Value
             ipos = vURL.IndexOf("://")
 
             If ipos >= 0 Then
@@ -486,8 +486,8 @@ LocalErrorHandler:
         ' Same fallback as in AddSites: if the list query fails, the function returns False and no
         ' Sites folder is added.
         On Error GoTo L0
-        result = listsService.GetListItems(adate.Attributes.Item("Title").Value, Nothing, query, viewFields, Nothing, queryOptions)
-        nodeSites.Text = adate.Attributes.Item("Title").Value
+        result = listsService.GetListItems(adate.Attributes.ItemOf("Title").Value, Nothing, query, viewFields, Nothing, queryOptions)
+        nodeSites.Text = adate.Attributes.ItemOf("Title").Value
         bRet = True
 L0:
         If bRet = False Then
@@ -500,8 +500,8 @@ L0:
         xmlNodeList2 = webs.SelectNodes("*")
 
         For Each xmlNode2 In xmlNodeList2
-            nodSub = New TreeNode(xmlNode2.Attributes.Item("ows_SiteTitle").Value, 2, 2)
-            vURL = xmlNode2.Attributes.Item("ows_SiteURL").Value
+            nodSub = New TreeNode(xmlNode2.Attributes.ItemOf("ows_SiteTitle").Value, 2, 2)
+            vURL = xmlNode2.Attributes.ItemOf("ows_SiteURL").Value
 
             ipos = vURL.IndexOf("://")
 
@@ -566,10 +566,10 @@ LocalErrorHandler:
         xmlNodeList = xmlNode2.SelectNodes("*")
 
         For Each xmlNode2 In xmlNodeList
-            stTitle = xmlNode2.Attributes.Item("Name").Value
+            stTitle = xmlNode2.Attributes.ItemOf("Name").Value
             ' Users for whom GetPersonalPath returns "" have no personal site and are skipped. The
             ' returned path becomes the node's Tag.
-            stLoginname = Me.ServerClass.GetPersonalPath(xmlNode2.Attributes.Item("LoginName").Value)
+            stLoginname = Me.ServerClass.GetPersonalPath(xmlNode2.Attributes.ItemOf("LoginName").Value)
             If stLoginname = "" Then
                 Continue For
             End If
@@ -630,9 +630,9 @@ LocalErrorHandler:
         webda = usercoll.SelectNodes("*")
         For Each usercoll In webda
 
-            stTitle = usercoll.Attributes.Item("Title").Value
+            stTitle = usercoll.Attributes.ItemOf("Title").Value
             nodSub = New TreeNode(stTitle, 2, 2)
-            webURL = New System.Uri(usercoll.Attributes.Item("Url").Value)
+            webURL = New System.Uri(usercoll.Attributes.ItemOf("Url").Value)
 
             nodSub.Tag = webURL.LocalPath
             nodSub.ToolTipText = nodSub.Tag
