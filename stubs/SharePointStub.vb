@@ -59,17 +59,14 @@ Module SharePointStub
         ' WEBPATH/_vti_bin/SERVICE.asmx: the call is made on the web at WEBPATH.
         Dim requestPath = Uri.UnescapeDataString(context.Request.Url.AbsolutePath)
         Dim at = requestPath.IndexOf("/_vti_bin/", StringComparison.OrdinalIgnoreCase)
-        Dim web = If(at < 0, Nothing, Find(requestPath.Substring(0, at)))
-        If web Is Nothing OrElse web.Name <> "Web" OrElse
+        Dim web = If(at < 0, Nothing, Find(requestPath.Substring(0, at), "Web"))
+        If web Is Nothing OrElse
                 (requestPath.EndsWith("/AreaService.asmx", StringComparison.OrdinalIgnoreCase) AndAlso Not server.<Area>.Any()) Then
             Reply(context, 404, Nothing)
             Return
         End If
         Dim limit = CLng(If(server.@MaxRequestLength, "0"))
-        If limit > 0 AndAlso body.Length > limit Then
-            Reply(context, 500, Fault("Maximum request length exceeded."))
-            Return
-        End If
+        If limit > 0 AndAlso body.Length > limit Then Throw New ArgumentException("Maximum request length exceeded.")
         Reply(context, 200, Envelope(Answer(XElement.Parse(body).<soap:Body>.Elements().First(), web)))
     End Sub
 
@@ -84,23 +81,22 @@ Module SharePointStub
             Case "webSendFunctionLevel"
                 Return Result(ConnNs, op, CInt(server.@FunctionLevel))
             Case "webFolderExist"
-                Dim folder = Find(arg("strInFolderUrl"))
-                Return Result(ConnNs, op, If(folder IsNot Nothing AndAlso (folder.Name = "Library" OrElse folder.Name = "Folder"), 1, 0))
+                Return Result(ConnNs, op, If(IsFolder(Find(arg("strInFolderUrl"))), 1, 0))
             Case "webFileStatus"
-                doc = FindFile(arg("strInFileUrl"))
+                doc = Find(arg("strInFileUrl"), "File")
                 Return Result(ConnNs, op, If(doc Is Nothing, -1, If(doc.@CheckedOutBy = "", 0, 2)))
             Case "webGetFileCheckOutBy"
-                doc = FindFile(arg("strInFileUrl"))
+                doc = Find(arg("strInFileUrl"), "File")
                 Return Result(ConnNs, op, If(doc Is Nothing, "", doc.@CheckedOutBy))
             Case "webCheckOut"
-                doc = FindFile(arg("strOutFile"))
+                doc = Find(arg("strOutFile"), "File")
                 If doc Is Nothing Then Return Result(ConnNs, op, -3)
                 If doc.@CheckedOutBy <> "" Then Return Result(ConnNs, op, -2)
                 doc.@CheckedOutBy = caller
                 Save()
                 Return Result(ConnNs, op, 0)
             Case "webCheckIn"
-                doc = FindFile(arg("strInFileUrl"))
+                doc = Find(arg("strInFileUrl"), "File")
                 If doc Is Nothing Then Return Result(ConnNs, op, -3)
                 If Not String.Equals(doc.@CheckedOutBy, caller, StringComparison.OrdinalIgnoreCase) Then Return Result(ConnNs, op, -2)
                 doc.@Title = arg("strTitle")
@@ -110,7 +106,7 @@ Module SharePointStub
                 AddVersion(doc, IO.File.ReadAllBytes(ContentPath(doc.<Version>.Last())), arg("strCheckInComment"))
                 Return Result(ConnNs, op, 0)
             Case "Publish"
-                doc = FindFile(arg("strFileUrl"))
+                doc = Find(arg("strFileUrl"), "File")
                 If doc Is Nothing Then Return Result(ConnNs, op, -3)
                 If doc.@CheckedOutBy <> "" Then Return Result(ConnNs, op, -2)
                 doc.<Version>.Last().@Published = "true"
@@ -136,10 +132,10 @@ Module SharePointStub
                 Dim library = Find(Parent(arg("strInFileUrl")))?.AncestorsAndSelf("Library").FirstOrDefault()
                 Return Result(ConnNs, op, If(library Is Nothing, -1, library.<Field>.Count()))
             Case "webGetVersionID"
-                doc = FindFile(arg("strInFileUrl"))
+                doc = Find(arg("strInFileUrl"), "File")
                 Return Result(ConnNs, op, If(doc Is Nothing, -1, CInt(doc.<Version>.Last().@ID)))
             Case "webDeleteVersions"
-                doc = FindFile(arg("strInFileUrl"))
+                doc = Find(arg("strInFileUrl"), "File")
                 If doc Is Nothing Then Return Result(ConnNs, op, False)
                 Dim first = CInt(arg("nVerStart")), last = CInt(arg("nVerEnd"))
                 ' The current version stays.
@@ -152,10 +148,9 @@ Module SharePointStub
             Case "webPersonalPath"
                 Dim account = arg("userAccount")
                 Dim user = account.Substring(account.IndexOf("\") + 1).Split("@"c)(0)
-                Dim personal = Find("/personal/" & user)
-                Return Result(ConnNs, op, If(personal IsNot Nothing AndAlso personal.Name = "Web", personal.@Path, ""))
+                Return Result(ConnNs, op, If(Find("/personal/" & user, "Web")?.@Path, ""))
             Case "webGetLoginUser"
-                If Find(arg("strUrl"))?.Name <> "Web" Then Throw New ArgumentException("No web at " & arg("strUrl"))
+                If Find(arg("strUrl"), "Web") Is Nothing Then Throw New ArgumentException("No web at " & arg("strUrl"))
                 Return Result(ConnNs, op, caller)
             Case "GetListCollection"
                 Return Result(SoapNs, op, <Lists><%= From library In web.<Library> Select
@@ -169,15 +164,15 @@ Module SharePointStub
                            Select <z:row ows_SiteTitle=<%= site.@Title %> ows_SiteURL=<%= host & site.@Path %>/>
                 Else
                     Dim folderUrl = request.Descendants().Where(Function(e) e.Name.LocalName = "Folder").Select(Function(e) e.Value).FirstOrDefault()
-                    Dim folder = If(folderUrl Is Nothing, web.<Library>.FirstOrDefault(Function(l) l.@Title = arg("listName")), Find(folderUrl))
-                    rows = If(folder Is Nothing OrElse folder.Name = "Web", Enumerable.Empty(Of XElement)(), folder.Elements().Where(Function(e) e.Name = "Folder" OrElse e.Name = "File").Select(
+                    Dim folder = Find(folderUrl)
+                    rows = If(Not IsFolder(folder), Enumerable.Empty(Of XElement)(), folder.Elements().Where(Function(e) e.Name = "Folder" OrElse e.Name = "File").Select(
                         Function(e, i) <z:row ows_ID=<%= i + 1 %> ows_FSObjType=<%= i + 1 & ";#" & If(e.Name = "Folder", 1, 0) %>
                                            ows_FileLeafRef=<%= i + 1 & ";#" & e.@Name %> ows_FileRef=<%= i + 1 & ";#" & folderUrl & "/" & e.@Name %>/>))
                 End If
                 Return Result(SoapNs, op, <listitems><rs:data ItemCount=<%= rows.Count() %>><%= rows %></rs:data></listitems>)
             Case "GetWeb"
-                Dim target = If(arg("webUrl") = ".", web, Find(arg("webUrl")))
-                If target?.Name <> "Web" Then Throw New ArgumentException("No web at " & arg("webUrl"))
+                Dim target = If(arg("webUrl") = ".", web, Find(arg("webUrl"), "Web"))
+                If target Is Nothing Then Throw New ArgumentException("No web at " & arg("webUrl"))
                 Return Result(SoapNs, op, WebEntry(target))
             Case "GetWebCollection"
                 Return Result(SoapNs, op, <Webs><%= From subWeb In server.<Web>
@@ -209,9 +204,10 @@ Module SharePointStub
         Return <Web Title=<%= web.@Title %> Url=<%= host & web.@Path %>/>
     End Function
 
-    ' The Web, Library, Folder or File that a full URL or a path names, or Nothing. The walk starts
-    ' at the web with the longest path that begins it; libraries go by Url, the rest by Name.
-    Function Find(ByVal url As String) As XElement
+    ' The Web, Library, Folder or File that a full URL or a path names, or Nothing; where a kind is
+    ' given, only an element of that kind. The walk starts at the web with the longest path that
+    ' begins it; libraries go by Url, the rest by Name.
+    Function Find(ByVal url As String, Optional ByVal kind As String = Nothing) As XElement
         If url Is Nothing Then Return Nothing
         Dim target = If(url.Contains("://"), New Uri(url).LocalPath, url).TrimEnd("/"c)
         Dim node = server.<Web>.Where(Function(w) target.Equals(w.@Path, StringComparison.OrdinalIgnoreCase) OrElse
@@ -222,12 +218,11 @@ Module SharePointStub
             node = node.Elements().FirstOrDefault(Function(e) part.Equals(If(e.Name = "Library", e.@Url, If(e.Name = "Folder" OrElse e.Name = "File", e.@Name, Nothing)), StringComparison.OrdinalIgnoreCase))
             If node Is Nothing Then Return Nothing
         Next
-        Return node
+        Return If(kind Is Nothing OrElse node.Name = kind, node, Nothing)
     End Function
 
-    Function FindFile(ByVal url As String) As XElement
-        Dim node = Find(url)
-        Return If(node IsNot Nothing AndAlso node.Name = "File", node, Nothing)
+    Function IsFolder(ByVal node As XElement) As Boolean
+        Return node IsNot Nothing AndAlso (node.Name = "Library" OrElse node.Name = "Folder")
     End Function
 
     Function Parent(ByVal url As String) As String
@@ -238,7 +233,7 @@ Module SharePointStub
     ' -2 where its library or folder is missing.
     Function Store(ByVal url As String, ByVal content As Byte()) As Integer
         Dim folder = Find(Parent(url))
-        If folder Is Nothing OrElse folder.Name = "Web" OrElse folder.Name = "File" Then Return -2
+        If Not IsFolder(folder) Then Return -2
         Dim name = url.Substring(url.LastIndexOf("/"c) + 1)
         Dim doc = folder.<File>.FirstOrDefault(Function(f) name.Equals(f.@Name, StringComparison.OrdinalIgnoreCase))
         If doc Is Nothing Then
