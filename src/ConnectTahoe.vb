@@ -212,6 +212,7 @@ Public Class ConnectTahoe
                 End If
             End If
             ConDialog.Close()
+            ConDialog.Dispose()
         Else
             If ServerClass.ConnectOpen = True Then
                 bReturn = True
@@ -259,6 +260,7 @@ Public Class ConnectTahoe
                 ' dialog closes.
                 bReturn = ServerClass.TimerResult
                 ConDialog.Close()
+                ConDialog.Dispose()
                 conDialogInstance = Nothing
             Else
                 bReturn = ServerClass.SaveFile(Folder, LocalFolder, File)
