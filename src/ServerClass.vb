@@ -539,6 +539,7 @@ Err_Handling:
 Err_Handling:
         LogOut("Save0-98: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
         Save0 = False
+        Fs.Close()
         Call SetErrorCode()
         m_serConnectService.PreAuthenticate = True
         m_serConnectService.Timeout = nTimeOut
@@ -649,6 +650,7 @@ Err_Handling:
 Err_fileOpen:
         LogOut("Save1-99: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
         Save1 = False
+        If Fs IsNot Nothing Then Fs.Close()
         ErrorCode = 3005
         Err.Clear()
         Exit Function
