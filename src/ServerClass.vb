@@ -233,6 +233,8 @@ Friend Class ServerClass
 
         If nRet = 1 Then
             IsVersionFolder = True
+        ElseIf nRet = -2 Or nRet = -3 Then
+            GoTo Err_Handling
         Else
             IsVersionFolder = False
         End If
