@@ -973,7 +973,7 @@ Err_Handling:
         xmlQuery = xdoc.CreateNode(Xml.XmlNodeType.Element, "QueryOptions", "")
 
         xmlQuery.InnerXml = "<IncludeMandatoryColumns>" _
-             + "FALSE</IncludeMandatoryColumns>" + "<DateInUtc>" + "TRUE</DateInUtc>" + "<Folder>" + wsURL + nodParent.Tag + "</Folder>"
+             + "FALSE</IncludeMandatoryColumns>" + "<DateInUtc>" + "TRUE</DateInUtc>" + "<Folder>" + System.Security.SecurityElement.Escape(wsURL & nodParent.Tag) + "</Folder>"
         Dim colItems As Xml.XmlNode = ListService.GetListItems(xmlnode.Attributes("Title").Value, Nothing, Nothing, Nothing, Nothing, xmlQuery)
         ' Recursion stops when the service returns the same item set as the previous call.
         ' Otherwise identical folders would be added again level after level without end.
