@@ -131,291 +131,134 @@ Namespace AreaService
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Delegate Sub SetAreaListingDataCompletedEventHandler(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    ''' <summary>
+    ''' The event arguments that the completion delegates above name. No call here is made
+    ''' asynchronously, so they carry no result.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class CreateAreaCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class CreateAreaListingCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetAreaDataCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As AreaData
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),AreaData)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetAreaListingDataCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetAreaListingsCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid()
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid())
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetDocumentsAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetHomeAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetKeywordsAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetMySiteAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetNewsAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetSearchAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetSitesDirectoryAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetSubAreasCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid()
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid())
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetTopicsAreaIDCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Guid
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Guid)
-            End Get
-        End Property
     End Class
 
     ''' <summary>

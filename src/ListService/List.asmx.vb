@@ -37,109 +37,53 @@ Namespace ListService
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Delegate Sub GetListCollectionCompletedEventHandler(ByVal sender As Object, ByVal e As GetListCollectionCompletedEventArgs)
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    ''' <summary>
+    ''' The event arguments that the completion delegates above name. No call here is made
+    ''' asynchronously, so they carry no result.
+    ''' </summary>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class AddAttachmentCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As String
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),String)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class AddListCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Xml.XmlNode
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Xml.XmlNode)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetAttachmentCollectionCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Xml.XmlNode
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Xml.XmlNode)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetListAndViewCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Xml.XmlNode
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Xml.XmlNode)
-            End Get
-        End Property
     End Class
 
-    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1"),  _
-     System.Diagnostics.DebuggerStepThroughAttribute(),  _
-     System.ComponentModel.DesignerCategoryAttribute("code")>  _
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.0.30319.1")>  _
     Public Class GetListCollectionCompletedEventArgs
         Inherits System.ComponentModel.AsyncCompletedEventArgs
 
-        Private results() As Object
-
-        Friend Sub New(ByVal results() As Object, ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
+        Friend Sub New(ByVal exception As System.Exception, ByVal cancelled As Boolean, ByVal userState As Object)
             MyBase.New(exception, cancelled, userState)
-            Me.results = results
         End Sub
-
-        Public ReadOnly Property Result() As System.Xml.XmlNode
-            Get
-                Me.RaiseExceptionIfNecessary
-                Return CType(Me.results(0),System.Xml.XmlNode)
-            End Get
-        End Property
     End Class
 
     ''' <summary>
