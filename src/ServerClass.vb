@@ -22,7 +22,7 @@ Friend Class ServerClass
     Public NetCredentials As System.Net.NetworkCredential
 
     Public strWorkSpace As String
-    Private parenetXmlListItems As Xml.XmlNode
+    Private previousXmlListItems As Xml.XmlNode
 
     Private m_serConnectService As ScandAllConnService.ScandAllConnService
 
@@ -116,7 +116,6 @@ Friend Class ServerClass
             Try
                 LogOut("ConnectOpen-03: UserName=" & UserName & " Password=********" & " Domain=" & Domain)
 
-                NetCredentials = Nothing
                 NetCredentials = New System.Net.NetworkCredential(UserName, Password, Domain)
 
                 m_serConnectService = New ScandAllConnService.ScandAllConnService()
@@ -209,8 +208,8 @@ Friend Class ServerClass
     Public Function IsVersionFolder(ByVal Folder As String) As Boolean
         LogOut("IsVersionFolder-01: Folder=" & Folder)
         Dim strURL As String
-        Dim S As String
-        Dim retrycountN As Long
+        Dim strErrDesc As String
+        Dim nErrNumber As Long
         Dim nRet As Integer
 
         IsVersionFolder = False
@@ -243,23 +242,21 @@ Friend Class ServerClass
         Exit Function
 
     Err_Handling:
-        retrycountN = Err.Number
-        S = Err.Description
+        nErrNumber = Err.Number
+        strErrDesc = Err.Description
         IsVersionFolder = False
         ' The server's folder result replaces Err.Number, so SetErrorCode maps -2 to 1010 and
         ' -3 to 1011. If the call itself threw, nRet is still 0 and the code becomes 1000.
         Err.Number = nRet
         Err.Description = "File does not exit."
         Call SetErrorCode()
-        LogOut("IsVersionFolder-99: lRet=" & nRet.ToString & ", Err.Number=" & retrycountN.ToString & ", Err.Desc=" & S)
+        LogOut("IsVersionFolder-99: lRet=" & nRet.ToString & ", Err.Number=" & nErrNumber.ToString & ", Err.Desc=" & strErrDesc)
     End Function
 
     Public Function IsFileStatus(ByVal Folder As String, ByVal File As String) As Short
         LogOut("IsFileStatus-01: Folder=" & Folder & ", File=" & File)
         Dim nRet, nStatus As Short
         Dim strURL, strCheckedOutBy As String
-        Dim S As String
-        Dim retrycountN As Long
 
         On Error GoTo Err_Handling
 
@@ -305,8 +302,6 @@ Friend Class ServerClass
         Exit Function
 
     Err_Handling:
-        retrycountN = Err.Number
-        S = Err.Description
         nRet = -1
         Call SetErrorCode()
         LogOut("IsVersionFolder-99: RC=" & nRet.ToString & ", Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
@@ -360,7 +355,7 @@ Friend Class ServerClass
         LogOut("CompareUserName-04: strUserNameTmp=" & strUserNameTmp & ", strDomainTmp=" & strDomainTmp _
                & ", UserName=" & UserName & ", Domain=" & Domain)
 
-        If StrComp(UCase(strUserNameTmp), UCase(UserName), 1) = 0 And (StrComp(UCase(strDomainTmp), UCase(Domain), vbTextCompare) = 0 _
+        If StrComp(UCase(strUserNameTmp), UCase(UserName), vbTextCompare) = 0 And (StrComp(UCase(strDomainTmp), UCase(Domain), vbTextCompare) = 0 _
                      Or strDomainTmp = "" Or Domain = "") Then
             CompareUserName = True
         Else
@@ -466,18 +461,18 @@ Friend Class ServerClass
         ' SPS-CLT-MODE-S forces a single whole-file send and is checked first. SPS-CLT-MODE-M
         ' forces the chunked send.
         If System.IO.File.Exists(strDataPath & "\ScandAllPRO\SPS-CLT-MODE-S.txt") Then
-            Return Save0(strSrcURL, strURL, nTimeOut)
+            Return SaveWhole(strSrcURL, strURL, nTimeOut)
         End If
         If System.IO.File.Exists(strDataPath & "\ScandAllPRO\SPS-CLT-MODE-M.txt") Then
-            Return Save1(strSrcURL, strURL, nTimeOut)
+            Return SaveChunked(strSrcURL, strURL, nTimeOut)
         End If
         ' With no marker file, the whole-file send is tried first. If it fails, ErrorCode is
         ' reset and the chunked send is tried. The result of the chunked send is then the
         ' result of Save.
-        Save = Save0(strSrcURL, strURL, nTimeOut)
+        Save = SaveWhole(strSrcURL, strURL, nTimeOut)
         If Not Save Then
             ErrorCode = 0
-            Return Save1(strSrcURL, strURL, nTimeOut)
+            Return SaveChunked(strSrcURL, strURL, nTimeOut)
         End If
         Exit Function
 
@@ -489,7 +484,7 @@ Err_Handling:
         m_serConnectService.Timeout = nTimeOut
     End Function
 
-    Private Function Save0(ByVal srcUrl As String, ByVal strURL As String, ByRef nTimeOut As Integer) As Boolean
+    Private Function SaveWhole(ByVal srcUrl As String, ByVal strURL As String, ByRef nTimeOut As Integer) As Boolean
         LogOut("Save0-01: srcUrl=" & srcUrl)
         On Error GoTo Err_fileOpen
         Dim Fs As System.IO.FileStream = System.IO.File.OpenRead(srcUrl)
@@ -532,7 +527,7 @@ Err_Handling:
 
         m_serConnectService.PreAuthenticate = True
         m_serConnectService.Timeout = nTimeOut
-        Save0 = True
+        SaveWhole = True
 
         LogOut("Save0-12")
 
@@ -540,7 +535,7 @@ Err_Handling:
 
 Err_Handling:
         LogOut("Save0-98: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
-        Save0 = False
+        SaveWhole = False
         Fs.Close()
         Call SetErrorCode()
         m_serConnectService.PreAuthenticate = True
@@ -551,13 +546,13 @@ Err_Handling:
 ' SetErrorCode.
 Err_fileOpen:
         LogOut("Save0-99: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
-        Save0 = False
+        SaveWhole = False
         ErrorCode = 3005
         Err.Clear()
         Exit Function
     End Function
 
-    Private Function Save1(ByVal srcUrl As String, ByVal strURL As String, ByRef nTimeOut As Integer) As Boolean
+    Private Function SaveChunked(ByVal srcUrl As String, ByVal strURL As String, ByRef nTimeOut As Integer) As Boolean
         ' サーバーへの負荷分散手法。
         LogOut("Save1-01: srcUrl=" & srcUrl)
 
@@ -635,7 +630,7 @@ Err_fileOpen:
 
         m_serConnectService.PreAuthenticate = True
         m_serConnectService.Timeout = nTimeOut
-        Save1 = True
+        SaveChunked = True
 
         LogOut("Save1-12")
 
@@ -643,7 +638,7 @@ Err_fileOpen:
 
 Err_Handling:
         LogOut("Save1-98: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
-        Save1 = False
+        SaveChunked = False
         Call SetErrorCode()
         m_serConnectService.PreAuthenticate = True
         m_serConnectService.Timeout = nTimeOut
@@ -651,7 +646,7 @@ Err_Handling:
 
 Err_fileOpen:
         LogOut("Save1-99: Err.Number=" & Err.Number.ToString & ", Err.Desc=" & Err.Description)
-        Save1 = False
+        SaveChunked = False
         If Fs IsNot Nothing Then Fs.Close()
         ErrorCode = 3005
         Err.Clear()
@@ -720,33 +715,32 @@ Err_Handling:
         LogOut("CheckIn-01: Folder=" & Folder & ", File=" & File)
         CheckIn = False
         Dim strURL As String
-        Dim iIndex As Integer
+        Dim nRet As Integer
 
         On Error GoTo Err_Handling
 
         strURL = PreCreateURL(Folder, File)
         LogOut("CheckIn-02: strURL=" & strURL)
 
-        iIndex = 0
-        iIndex = m_serConnectService.webCheckIn(strURL, Connect.CheckInComment, Connect.Title, Connect.Keywords, Connect.Description)
+        nRet = m_serConnectService.webCheckIn(strURL, Connect.CheckInComment, Connect.Title, Connect.Keywords, Connect.Description)
 
-        LogOut("CheckIn-03: iIndex=" & iIndex.ToString)
-        If iIndex = 0 Then
+        LogOut("CheckIn-03: iIndex=" & nRet.ToString)
+        If nRet = 0 Then
             CheckIn = True
             Exit Function
         End If
 
-' Reached both by a non-zero result falling through and by an exception. After an exception iIndex
+' Reached both by a non-zero result falling through and by an exception. After an exception nRet
 ' is usually 0, which maps to 1000.
 Err_Handling:
-        LogOut("CheckIn-99: iIndex=" & iIndex.ToString)
+        LogOut("CheckIn-99: iIndex=" & nRet.ToString)
         CheckIn = False
         ' -2 maps to 1010 and -3 maps to 1011 through SetErrorCode. Other values map to 1000
         ' unless they match another listed number.
-        Err.Number = iIndex
-        If iIndex = -2 Then
+        Err.Number = nRet
+        If nRet = -2 Then
             Err.Description = "File is not checked in or out."
-        ElseIf iIndex = -3 Then
+        ElseIf nRet = -3 Then
             Err.Description = "File does not exit."
         Else
             Err.Description = "File check in failed."
@@ -758,28 +752,28 @@ Err_Handling:
         LogOut("CheckOut-01: Folder=" & Folder & ", File=" & File)
         CheckOut = False
         Dim strURL As String
-        Dim iIndex As Integer
+        Dim nRet As Integer
 
         On Error GoTo Err_Handling
 
         strURL = PreCreateURL(Folder, File)
 
         LogOut("CheckOut-02: strURL=" & strURL)
-        iIndex = m_serConnectService.webCheckOut(strURL)
-        LogOut("CheckOut-03: iIndex=" & iIndex.ToString)
+        nRet = m_serConnectService.webCheckOut(strURL)
+        LogOut("CheckOut-03: iIndex=" & nRet.ToString)
 
-        If iIndex = 0 Then
+        If nRet = 0 Then
             CheckOut = True
             Exit Function
         End If
 
 Err_Handling:
-        LogOut("CheckOut-99: iIndex=" & iIndex.ToString)
+        LogOut("CheckOut-99: iIndex=" & nRet.ToString)
         CheckOut = False
-        Err.Number = iIndex
-        If iIndex = -2 Then
+        Err.Number = nRet
+        If nRet = -2 Then
             Err.Description = "File is not checked in or out."
-        ElseIf iIndex = -3 Then
+        ElseIf nRet = -3 Then
             Err.Description = "File does not exit."
         Else
             Err.Description = "File check out failed."
@@ -790,7 +784,7 @@ Err_Handling:
     Public Function Publish(ByVal Folder As String, ByVal File As String) As Boolean
         LogOut("Publish-01: Folder=" & Folder & ", File=" & File)
         Dim strURL As String
-        Dim iIndex As Integer
+        Dim nRet As Integer
 
         Publish = False
 
@@ -799,19 +793,19 @@ Err_Handling:
         strURL = PreCreateURL(Folder, File)
         LogOut("Publish-02: strURL=" & strURL)
 
-        iIndex = m_serConnectService.Publish(strURL, File)
+        nRet = m_serConnectService.Publish(strURL, File)
 
-        LogOut("Publish-03: iIndex=" & iIndex.ToString)
-        If iIndex = 0 Then
+        LogOut("Publish-03: iIndex=" & nRet.ToString)
+        If nRet = 0 Then
             Publish = True
             Exit Function
         End If
 
 Err_Handling:
-        LogOut("Publish-99: iIndex=" & iIndex.ToString)
+        LogOut("Publish-99: iIndex=" & nRet.ToString)
         Publish = False
         ' -2 and -3 map to 1010 and 1011 through SetErrorCode, as in CheckIn.
-        Err.Number = iIndex
+        Err.Number = nRet
         Err.Description = "Publish failed"
         Call SetErrorCode()
     End Function
@@ -857,7 +851,6 @@ Err_Handling:
 
     Public Function SiteDialog() As Boolean
         ErrorCode = 0
-        Dim nPos As Integer
         Dim SiteForm As SiteDlg
         Dim nodParent, node As TreeNode
 
@@ -867,14 +860,6 @@ Err_Handling:
         SiteForm.TreeView1.BeginUpdate()
         SiteForm.TreeView1.Nodes.Clear()
         Dim OpnURL As String
-        nPos = InStr(1, LoginUser, "\", CompareMethod.Text)
-        Dim strUsername As String = Right(LoginUser, Len(LoginUser) - nPos)
-        If nPos = 0 Then
-            nPos = InStr(LoginUser, "@", CompareMethod.Text)
-            If nPos > 0 Then
-                strUsername = Left(LoginUser, nPos - 1)
-            End If
-        End If
         OpnURL = MakeUrlHost()
         nodParent = New TreeNode(MakeUrlHost, 0, 0)
         nodParent.Tag = OpnURL
@@ -910,7 +895,7 @@ Err_Handling:
         oListService.PreAuthenticate = True
 
         Dim ndListCollection As Xml.XmlNode
-        Dim strStation As String
+        Dim strLibraryPath As String
         With oListService
             ndListCollection = .GetListCollection()
         End With
@@ -920,31 +905,31 @@ Err_Handling:
             ' Only libraries with BaseType "1" that are not hidden are listed.
             If node.Attributes("BaseType").Value = "1" And node.Attributes("Hidden").Value <> "True" Then
 
-                strStation = node.Attributes("DefaultViewUrl").Value
+                strLibraryPath = node.Attributes("DefaultViewUrl").Value
                 ' Two trailing segments are removed from the default view URL.
                 ' "/personal/u/Shared Documents/Forms/AllItems.aspx" becomes
                 ' "/personal/u/Shared Documents".
-                nPos = InStrRev(strStation, "/", , CompareMethod.Text)
+                nPos = InStrRev(strLibraryPath, "/", , CompareMethod.Text)
                 If nPos > 0 Then
-                    strStation = Left(strStation, nPos - 1)
+                    strLibraryPath = Left(strLibraryPath, nPos - 1)
                 End If
-                nPos = InStrRev(strStation, "/", , CompareMethod.Text)
+                nPos = InStrRev(strLibraryPath, "/", , CompareMethod.Text)
                 If nPos > 0 Then
-                    strStation = Left(strStation, nPos - 1)
+                    strLibraryPath = Left(strLibraryPath, nPos - 1)
                 End If
                 nodChild = New TreeNode(node.Attributes("Title").Value, 3, 3)
 
                 ' When the parent tag is longer than "/", it is cut off the front. Parent
                 ' "/personal/u" then leaves "/Shared Documents".
                 If Len(nodParent.Tag) > 1 Then
-                    strStation = Mid(strStation, Len(nodParent.Tag) + 1)
+                    strLibraryPath = Mid(strLibraryPath, Len(nodParent.Tag) + 1)
                 End If
-                nodChild.Tag = strStation
-                nodChild.ToolTipText = Mid(CType(nodChild.Tag, String), 2)
+                nodChild.Tag = strLibraryPath
+                nodChild.ToolTipText = Mid(nodChild.Tag, 2)
                 nodParent.Nodes.Add(nodChild)
                 ' The repeat check is reset for each library, so the first AddFolder call for
                 ' a library always runs.
-                parenetXmlListItems = Nothing
+                previousXmlListItems = Nothing
                 Call AddFolder(node, oListService, nodChild, wsURL)
 
             End If
@@ -966,8 +951,8 @@ Err_Handling:
         lInd1 = 0
         lInd2 = 0
         intStart = 0
-        Dim strOverName As String = ""
-        Dim strFolderStation As String = ""
+        Dim strFolderName As String = ""
+        Dim strFolderPath As String = ""
         Dim xdoc As New Xml.XmlDocument
 
         xmlQuery = xdoc.CreateNode(Xml.XmlNodeType.Element, "QueryOptions", "")
@@ -977,10 +962,10 @@ Err_Handling:
         Dim colItems As Xml.XmlNode = ListService.GetListItems(xmlnode.Attributes("Title").Value, Nothing, Nothing, Nothing, Nothing, xmlQuery)
         ' Recursion stops when the service returns the same item set as the previous call.
         ' Otherwise identical folders would be added again level after level without end.
-        If CompareXmlChildNode(colItems, parenetXmlListItems) Then
+        If CompareXmlChildNode(colItems, previousXmlListItems) Then
             Exit Function
         Else
-            parenetXmlListItems = colItems.Clone
+            previousXmlListItems = colItems.Clone
         End If
 
         ' Each self-closed "<z:row .../>" fragment is copied out of the XML text, and the node
@@ -1005,15 +990,15 @@ Err_Handling:
             ' An ows_FSObjType ending in ";#1" marks a folder. ows_FileLeafRef holds
             ' "id;#name", and only the part after ";#" is kept, so "12;#Invoices" gives
             ' "Invoices".
-            If CType(xmlPoint.Attributes("ows_FSObjType").Value, String).EndsWith(";#1") = True Then
+            If xmlPoint.Attributes("ows_FSObjType").Value.EndsWith(";#1") = True Then
 
-                strOverName = xmlPoint.Attributes("ows_FileLeafRef").Value
-                strOverName = strOverName.Remove(0, strOverName.IndexOf(";#") + 2)
+                strFolderName = xmlPoint.Attributes("ows_FileLeafRef").Value
+                strFolderName = strFolderName.Remove(0, strFolderName.IndexOf(";#") + 2)
 
-                strFolderStation = nodParent.Tag & "/" & strOverName
-                nodChild = New TreeNode(strOverName, 3, 3)
-                nodChild.Tag = strFolderStation
-                nodChild.ToolTipText = Mid(CType(nodChild.Tag, String), 2)
+                strFolderPath = nodParent.Tag & "/" & strFolderName
+                nodChild = New TreeNode(strFolderName, 3, 3)
+                nodChild.Tag = strFolderPath
+                nodChild.ToolTipText = Mid(nodChild.Tag, 2)
                 nodParent.Nodes.Add(nodChild)
                 Call AddFolder(xmlnode, ListService, nodChild, wsURL)
             End If
@@ -1052,7 +1037,7 @@ Err_Handling:
     Public Function FolderDialogB() As Boolean
         Dim FolderForm As FolderDlgB
         Dim nodParent As TreeNode
-        Dim strStation As String
+        Dim strSiteUrl As String
 
         On Error GoTo Err_Handling
 
@@ -1068,19 +1053,19 @@ Err_Handling:
             strWorkSpace = ""
         End If
         If strWorkSpace = "/" Then
-            strStation = MakeUrlHost()
+            strSiteUrl = MakeUrlHost()
         Else
-            strStation = MakeUrlHost() & strWorkSpace
+            strSiteUrl = MakeUrlHost() & strWorkSpace
         End If
 
-        FolderForm.strSite = strStation
+        FolderForm.strSite = strSiteUrl
 
         nodParent = New TreeNode(strWorkSpace, 1, 1)
         nodParent.Tag = strWorkSpace
         FolderForm.TreeView1.Nodes.Add(nodParent)
         ' When the library list cannot be read, the dialog is not shown and ErrorCode is
         ' already 1000.
-        If AddWorkSpaces(nodParent, strStation) Then
+        If AddWorkSpaces(nodParent, strSiteUrl) Then
             'ニードは下にある
         Else
             Exit Function
@@ -1105,8 +1090,7 @@ Err_Handling:
     ''' cleared afterwards, so later checks of Err.Number read 0.
     ''' </summary>
     Private Sub SetErrorCode()
-        Dim retrycountN As Integer = Err.Number
-        Select Case retrycountN
+        Select Case Err.Number
             Case 3705
                 ErrorCode = 2
             Case -2147217911
@@ -1157,10 +1141,10 @@ Err_Handling:
     Public Function GetPersonalPath(ByVal userAccount As String) As String
         '個人用URL取得
         On Error GoTo Err_Handling
-        Dim strHostWithPort As String
+        Dim strUrlHost As String
         Dim strPersonalPath As String
-        strHostWithPort = MakeUrlHost()
-        strPersonalPath = m_serConnectService.webPersonalPath(strHostWithPort, userAccount)
+        strUrlHost = MakeUrlHost()
+        strPersonalPath = m_serConnectService.webPersonalPath(strUrlHost, userAccount)
         ' A trailing slash is removed. Any failure, including a Nothing result, returns an
         ' empty string.
         Return strPersonalPath.TrimEnd("/"c)
