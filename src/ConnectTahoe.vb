@@ -189,7 +189,7 @@ Public Class ConnectTahoe
                 ConDialog.Label1.Location = New System.Drawing.Point(13, 12)
                 ConDialog.Label1.Size = New System.Drawing.Size(257, 41)
                 ConDialog.ClientSize = New System.Drawing.Size(282, 64)
-                ConDialog.Label1.Text = ConDialog.Label1.Text & Chr(13) & Chr(10) & resManager.GetString("str148")
+                ConDialog.Label1.Text = ConDialog.Label1.Text & vbCrLf & resManager.GetString("str148")
             End If
 
             ConDialog.SetData(ServerClass, "open")
@@ -470,7 +470,6 @@ FuncError:
 
     ' Disconnect Web Service
     Public Sub ConnectClose()
-        Dim nRet As Integer
         ServerClass.ConnectClose()
         ' After this, every wrapper except GetLastError and GetLastMessage throws until
         ' ConnectOpen is called again.
