@@ -122,9 +122,9 @@ ErrorExit:
 	End Function
 
 	'Windowハンドル設定
-	Friend Function SetParentEx(ByVal ChidHnd As IntPtr) As IntPtr
+	Friend Function SetParentEx(ByVal ChildHnd As IntPtr) As IntPtr
 
-		LogOut("SetParentEx: ChidHnd=" & ChidHnd.ToString)
+		LogOut("SetParentEx: ChidHnd=" & ChildHnd.ToString)
 
 		'通常の方法
 		Dim NewParentHnd As IntPtr = Process.GetCurrentProcess.MainWindowHandle
@@ -141,7 +141,7 @@ ErrorExit:
 			Dim OldHnd As IntPtr
 			' Here the return value is the child's previous parent from SetParent, not the new
 			' parent.
-			OldHnd = SetParent(ChidHnd, NewParentHnd)
+			OldHnd = SetParent(ChildHnd, NewParentHnd)
 			LogOut("SetParent: OldParentHnd=" & OldHnd.ToString)
 			SetParentEx = OldHnd
 		Else

@@ -31,7 +31,7 @@ Module CommonModule
         NameCheck = Flag
     End Function
 
-    Public Function getResouceManager() As System.Resources.ResourceManager
+    Public Function getResourceManager() As System.Resources.ResourceManager
         Dim assm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim myName As String = assm.GetName().Name
 

@@ -59,7 +59,7 @@ Friend Class ConnectDialog
     ''' </summary>
     Public Sub SetData(ByVal Server As ServerClass, ByVal Mode As String)
 
-        Dim resManager As System.Resources.ResourceManager = getResouceManager()
+        Dim resManager As System.Resources.ResourceManager = getResourceManager()
 
 
         'Server情報
@@ -86,7 +86,7 @@ Friend Class ConnectDialog
 	Public Sub SetData2(ByVal Server As ServerClass, ByVal Mode As String, ByVal Folder As String, ByVal LocalFolder As String, ByVal File As String)
 
         ' The folder and file values are used only when the mode is "save".
-        Dim resManager As System.Resources.ResourceManager = getResouceManager()
+        Dim resManager As System.Resources.ResourceManager = getResourceManager()
 
 		ServerClass = Server
 

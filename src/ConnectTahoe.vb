@@ -181,7 +181,7 @@ Public Class ConnectTahoe
         If ShowDialog Then
 
             Dim ConDialog As New ConnectDialog
-            Dim resManager As Resources.ResourceManager = getResouceManager()
+            Dim resManager As Resources.ResourceManager = getResourceManager()
             ConDialog.Label1.Text = resManager.GetString("str101")
             ' The resource value "NULL" means there is no second line. Otherwise the dialog is
             ' enlarged to fit both lines.
@@ -293,7 +293,7 @@ FuncError:
     Friend Sub RefreshConDlg()
         ' 共通リソースを読込
 
-        Dim resManager As Resources.ResourceManager = getResouceManager()
+        Dim resManager As Resources.ResourceManager = getResourceManager()
         conDialogInstance.Label1.Text = resManager.GetString("str102")
         conDialogInstance.Refresh()
 

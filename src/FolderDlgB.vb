@@ -17,7 +17,7 @@ Friend Class FolderDlgB
 	End Sub
 
     Private Sub FolderDlgB_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Dim res As System.Resources.ResourceManager = CommonModule.getResouceManager()
+        Dim res As System.Resources.ResourceManager = CommonModule.getResourceManager()
         Me.Text = res.GetString("str105")
         OKButton.Text = res.GetString("str106")
         CancelButton_Renamed.Text = res.GetString("str107")

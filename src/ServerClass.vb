@@ -406,7 +406,7 @@ Friend Class ServerClass
         On Error GoTo Err_Handling
 
         ErrorCode = 0
-        oResource = getResouceManager()
+        oResource = getResourceManager()
 
         strSrcURL = LocalFolder & "\" & FileName
 

@@ -19,7 +19,7 @@ Friend Class SiteDlg
 
 
     Private Sub SiteDlg_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
-        Dim rm As Resources.ResourceManager = getResouceManager()
+        Dim rm As Resources.ResourceManager = getResourceManager()
 
         Me.Text = rm.GetString("str111")
         OKButton.Text = rm.GetString("str106")
