@@ -3,7 +3,7 @@ Option Explicit On
 Friend Class FolderDlgB
 	Inherits System.Windows.Forms.Form
 	
-	Dim oObj As System.Windows.Forms.TreeNode
+	Dim nodSelected As System.Windows.Forms.TreeNode
 	Dim ConnectObject As ConnectTahoe
 	Dim ServerClass  As ServerClass
     Public strSite As String
@@ -26,12 +26,12 @@ Friend Class FolderDlgB
 	''' Only this handler sets SelectFlag to True, so callers can tell OK from Cancel.
 	''' </summary>
 	Private Sub OKButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles OKButton.Click
-		oObj = Me.TreeView1.SelectedNode
+		nodSelected = Me.TreeView1.SelectedNode
 		
 		' Site nodes (image 1) yield an empty folder; other nodes pass their Tag without its first
 		' character.
-		If oObj.ImageIndex <> 1 Then
-			ConnectObject.SelectFolder = Mid(oObj.Tag, 2)
+		If nodSelected.ImageIndex <> 1 Then
+			ConnectObject.SelectFolder = Mid(nodSelected.Tag, 2)
 		Else
 			ConnectObject.SelectFolder = ""
 		End If

@@ -7,7 +7,7 @@ Option Compare Text
 ''' </summary>
 Friend Class SiteDlg
     Inherits System.Windows.Forms.Form
-    Dim oObj As TreeNode
+    Dim nodSelected As TreeNode
     Dim ConnectObject As ConnectTahoe
     Private ServerClass As ServerClass
 
@@ -27,21 +27,20 @@ Friend Class SiteDlg
     End Sub
 
     Private Sub OKButton_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles OKButton.Click
-        Dim sWsName As String
-        oObj = TreeView1.SelectedNode
+        nodSelected = TreeView1.SelectedNode
 
 
         Dim stUrl As String
         Dim ipos As Short
         ' Must match the test in TreeView1_AfterSelect. Any other node yields an empty workspace.
-        If oObj.ImageIndex = 1 Or oObj.ImageIndex = 2 Then
-            stUrl = oObj.Tag
+        If nodSelected.ImageIndex = 1 Or nodSelected.ImageIndex = 2 Then
+            stUrl = nodSelected.Tag
 
             ipos = InStr(1, stUrl, "//")
 
             If ipos > 0 Then
                 ipos = InStr(ipos + 2, stUrl, "/")
-                stUrl = oObj.Tag.Substring(ipos - 1)
+                stUrl = nodSelected.Tag.Substring(ipos - 1)
             End If
 
             ConnectObject.SelectWorkspace = stUrl
@@ -90,9 +89,7 @@ LocalErrorHandler:
     End Sub
 
     Private Sub TreeView1_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles TreeView1.BeforeExpand
-        Dim oNode As TreeNode
         Dim nodCurrent As TreeNode
-        Dim sWsName As String
         Dim oCursor As System.Windows.Forms.Cursor
         nodCurrent = e.Node
 
@@ -116,8 +113,8 @@ LocalErrorHandler:
                     AddAreas(nodCurrent)
                     AddSites(nodCurrent)
                 Else
-                    AddAreas2(nodCurrent)
-                    AddSites2(nodCurrent)
+                    AddAreasThroughWebs(nodCurrent)
+                    AddSitesThroughWebs(nodCurrent)
                 End If
                 ' Personal sites are added in both branches, after areas and sites.
                 AddPersonalSites(nodCurrent)
@@ -125,7 +122,7 @@ LocalErrorHandler:
                 If IsExistAreaService() Then
                     AddSubAreas(nodCurrent)
                 Else
-                    AddSubAreas2(nodCurrent)
+                    AddSubAreasThroughWebs(nodCurrent)
                 End If
             ElseIf nodCurrent.ImageIndex = 2 Then
                 ' Site nodes keep a host-relative path in Tag. AddSubSites puts the host in front
@@ -161,60 +158,57 @@ LocalErrorHandler:
 
         Dim asAreasService As New AreaService.AreaService
         Dim guidHome As Guid
-        Dim adate As New AreaService.AreaData
-        Dim sWSList As String
+        Dim area As AreaService.AreaData
 
         Dim node As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
 
         asAreasService.Url = nodParent.Tag & "/_vti_bin/AreaService.asmx"
         asAreasService.Credentials = Me.ServerClass.NetCredentials
         asAreasService.PreAuthenticate = True
 
         guidHome = asAreasService.GetHomeAreaID()
-        adate = asAreasService.GetAreaData(guidHome)
+        area = asAreasService.GetAreaData(guidHome)
 
         'services folder
-        node = New TreeNode(adate.AreaName, 1, 1)
+        node = New TreeNode(area.AreaName, 1, 1)
         ' The home node's own Tag is the host root. Its placeholder carries the home area GUID,
         ' which AddSubAreas reads back.
         node.Tag = Me.ServerClass.MakeUrlHost() & "/"
         node.ToolTipText = "/"
         nodParent.Nodes.Add(node)
-        nodSubParent = New TreeNode("", 0, 0)
-        nodSubParent.Tag = guidHome
-        node.Nodes.Add(nodSubParent)
+        nodPlaceholder = New TreeNode("", 0, 0)
+        nodPlaceholder.Tag = guidHome
+        node.Nodes.Add(nodPlaceholder)
 
         Return True
 LocalErrorHandler: 
         Return False
     End Function
 
-    Private Function AddAreas2(ByRef nodParent As TreeNode) As Boolean
+    Private Function AddAreasThroughWebs(ByRef nodParent As TreeNode) As Boolean
         On Error GoTo LocalErrorHandler
 
-        Dim asAreasService As New WebsService.Webs
-        Dim guidHome As Guid
-        Dim adate As System.Xml.XmlNode
-        Dim sWSList As String
+        Dim webService As New WebsService.Webs
+        Dim xmlWeb As System.Xml.XmlNode
 
         Dim node As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
 
-        asAreasService.Url = nodParent.Tag & "/_vti_bin/Webs.asmx"
-        asAreasService.Credentials = Me.ServerClass.NetCredentials
-        asAreasService.PreAuthenticate = True
-        adate = asAreasService.GetWeb(".")
+        webService.Url = nodParent.Tag & "/_vti_bin/Webs.asmx"
+        webService.Credentials = Me.ServerClass.NetCredentials
+        webService.PreAuthenticate = True
+        xmlWeb = webService.GetWeb(".")
 
         'services folder
-        node = New TreeNode(adate.Attributes.ItemOf("Title").Value, 1, 1)
+        node = New TreeNode(xmlWeb.Attributes.ItemOf("Title").Value, 1, 1)
         node.Tag = Me.ServerClass.MakeUrlHost() & "/"
         node.ToolTipText = "/"
         nodParent.Nodes.Add(node)
-        nodSubParent = New TreeNode("", 0, 0)
-        ' The placeholder carries the web URL that AddSubAreas2 uses as its Webs endpoint.
-        nodSubParent.Tag = adate.Attributes.ItemOf("Url").Value
-        node.Nodes.Add(nodSubParent)
+        nodPlaceholder = New TreeNode("", 0, 0)
+        ' The placeholder carries the web URL that AddSubAreasThroughWebs uses as its Webs endpoint.
+        nodPlaceholder.Tag = xmlWeb.Attributes.ItemOf("Url").Value
+        node.Nodes.Add(nodPlaceholder)
 
         Return True
 LocalErrorHandler: 
@@ -226,12 +220,11 @@ LocalErrorHandler:
 
         Dim asAreasService As New AreaService.AreaService
         Dim aguidSub() As Guid
-        Dim adate As New AreaService.AreaData
+        Dim area As AreaService.AreaData
         ' Read the GUID from the placeholder before Nodes.Clear below removes it.
         Dim guidParent As Guid = nodParent.FirstNode.Tag
-        Dim i As Integer
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
 
         ' Clearing happens before the service calls. A failed load therefore leaves the node
         ' empty, with no placeholder to trigger a retry.
@@ -245,18 +238,18 @@ LocalErrorHandler:
         ' guidParent is reused as the loop variable. Each child's placeholder gets that child's
         ' GUID for its own later expansion.
         For Each guidParent In aguidSub
-            adate = asAreasService.GetAreaData(guidParent)
+            area = asAreasService.GetAreaData(guidParent)
             ' System areas are not offered as destinations.
-            If Not adate.System Then
-                nodSub = New TreeNode(adate.AreaName, 1, 1)
-                nodSub.Tag = adate.WebUrl
-                nodSub.ToolTipText = adate.WebUrl
+            If Not area.System Then
+                nodSub = New TreeNode(area.AreaName, 1, 1)
+                nodSub.Tag = area.WebUrl
+                nodSub.ToolTipText = area.WebUrl
 
                 nodParent.Nodes.Add(nodSub)
 
-                nodSubParent = New TreeNode("", 0, 0)
-                nodSubParent.Tag = guidParent
-                nodSub.Nodes.Add(nodSubParent)
+                nodPlaceholder = New TreeNode("", 0, 0)
+                nodPlaceholder.Tag = guidParent
+                nodSub.Nodes.Add(nodPlaceholder)
             End If
         Next
 
@@ -265,42 +258,39 @@ LocalErrorHandler:
         Return False
     End Function
 
-    Private Function AddSubAreas2(ByRef nodParent As TreeNode) As Boolean
+    Private Function AddSubAreasThroughWebs(ByRef nodParent As TreeNode) As Boolean
         On Error GoTo LocalErrorHandler
 
-        Dim asAreasService As New WebsService.Webs
         ' Read the URL from the placeholder before Nodes.Clear removes it. The Webs endpoint below
         ' is built from it.
         Dim sweburl As String = nodParent.FirstNode.Tag
-        Dim i As Integer
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
 
         nodParent.Nodes.Clear()
 
-        Dim asAreasService2 = New WebsService.Webs
-        Dim xmlNodeList As System.Xml.XmlNode
+        Dim webService = New WebsService.Webs
+        Dim xmlWebs As System.Xml.XmlNode
 
-        asAreasService2.Url = Me.ServerClass.MakeUrlHost() & "/_vti_bin/Webs.asmx"
-        asAreasService2.Url = sweburl & "/_vti_bin/Webs.asmx"
+        webService.Url = sweburl & "/_vti_bin/Webs.asmx"
 
-        asAreasService2.Credentials = Me.ServerClass.NetCredentials
-        asAreasService2.PreAuthenticate = True
-        xmlNodeList = asAreasService2.GetWebCollection
+        webService.Credentials = Me.ServerClass.NetCredentials
+        webService.PreAuthenticate = True
+        xmlWebs = webService.GetWebCollection
 
         Dim j As Integer
         Dim stSubUrl As String
-        For j = 0 To xmlNodeList.ChildNodes.Count - 1
-            nodSub = New TreeNode(xmlNodeList.ChildNodes.Item(j).Attributes.ItemOf("Title").Value, 1, 1)
-            stSubUrl = xmlNodeList.ChildNodes.Item(j).Attributes.ItemOf("Url").Value
+        For j = 0 To xmlWebs.ChildNodes.Count - 1
+            nodSub = New TreeNode(xmlWebs.ChildNodes.Item(j).Attributes.ItemOf("Title").Value, 1, 1)
+            stSubUrl = xmlWebs.ChildNodes.Item(j).Attributes.ItemOf("Url").Value
             nodSub.Tag = stSubUrl
             nodSub.ToolTipText = stSubUrl
 
             nodParent.Nodes.Add(nodSub)
 
-            nodSubParent = New TreeNode("", 0, 0)
-            nodSubParent.Tag = stSubUrl
-            nodSub.Nodes.Add(nodSubParent)
+            nodPlaceholder = New TreeNode("", 0, 0)
+            nodPlaceholder.Tag = stSubUrl
+            nodSub.Nodes.Add(nodPlaceholder)
         Next
 
         Return True
@@ -313,9 +303,9 @@ LocalErrorHandler:
         On Error GoTo LocalErrorHandler
 
         Dim listsService As New ListService.Lists
-        Dim guidWeb As Guid
-        Dim adate As New AreaService.AreaData
-        Dim webs As System.Xml.XmlNode
+        Dim guidSitesDirectory As Guid
+        Dim area As AreaService.AreaData
+        Dim xmlData As System.Xml.XmlNode
         Dim result As System.Xml.XmlNode
         Dim query As System.Xml.XmlNode
         Dim viewFields As System.Xml.XmlNode
@@ -323,14 +313,13 @@ LocalErrorHandler:
         Dim xmlNode2 As System.Xml.XmlNode
         Dim xmlNodeList2 As System.Xml.XmlNodeList
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
         Dim AreasService As AreaService.AreaService
         Dim xmlDoc As System.Xml.XmlDocument
         Dim nodeSites As TreeNode
         Dim i As Integer
         Dim vURL As String
         Dim ipos, ipos2 As Integer
-        Dim stitle As String
 
         Dim bRet As Boolean
         'サービス　エリアのリスト名
@@ -351,8 +340,6 @@ LocalErrorHandler:
                              "</queryOptions>"
 
         AreasService = New AreaService.AreaService
-        guidWeb = New Guid
-        adate = New AreaService.AreaData
 
 
         AreasService.Url = nodParent.Tag & "/_vti_bin/AreaService.asmx"
@@ -360,8 +347,8 @@ LocalErrorHandler:
         AreasService.PreAuthenticate = True
         ' The site directory area's name doubles as the list name queried in SiteDirectory's lists
         ' service.
-        guidWeb = AreasService.GetSitesDirectoryAreaID()
-        adate = AreasService.GetAreaData(guidWeb)
+        guidSitesDirectory = AreasService.GetSitesDirectoryAreaID()
+        area = AreasService.GetAreaData(guidSitesDirectory)
 
         listsService.Url = nodParent.Tag & "/SiteDirectory/_vti_bin/lists.asmx"
         listsService.Credentials = Me.ServerClass.NetCredentials
@@ -372,9 +359,9 @@ LocalErrorHandler:
         ' A failing GetListItems jumps to L0 with bRet still False. The function then exits
         ' returning False, and no Sites folder is added.
         On Error GoTo L0
-        result = listsService.GetListItems(adate.AreaName, Nothing, query, viewFields, Nothing, queryOptions)
+        result = listsService.GetListItems(area.AreaName, Nothing, query, viewFields, Nothing, queryOptions)
         ' The folder takes the area name only once the list query has succeeded.
-        nodeSites.Text = adate.AreaName
+        nodeSites.Text = area.AreaName
         bRet = True
 L0:
         If bRet = False Then
@@ -383,9 +370,8 @@ L0:
 
         On Error GoTo LocalErrorHandler
 
-        webs = result.SelectSingleNode("*")
-        xmlNodeList2 = webs.SelectNodes("*")
-        Dim X
+        xmlData = result.SelectSingleNode("*")
+        xmlNodeList2 = xmlData.SelectNodes("*")
         For Each xmlNode2 In xmlNodeList2
             nodSub = New TreeNode(xmlNode2.Attributes.ItemOf("ows_SiteTitle").Value, 2, 2)
             vURL = xmlNode2.Attributes.ItemOf("ows_SiteURL").Value
@@ -414,10 +400,10 @@ L0:
                     i = i + 1
                     nodeSites.Nodes.Add(nodSub)
 
-                    nodSubParent = New TreeNode("", 0, 0)
+                    nodPlaceholder = New TreeNode("", 0, 0)
                     ' The placeholder has no Tag. AddSubSites expands from the site node's own
                     ' path.
-                    nodSub.Nodes.Add(nodSubParent)
+                    nodSub.Nodes.Add(nodPlaceholder)
                 End If
             End If
         Next
@@ -427,15 +413,14 @@ LocalErrorHandler:
         Return False
     End Function
 
-    Private Function AddSites2(ByRef nodParent As TreeNode) As Boolean
+    Private Function AddSitesThroughWebs(ByRef nodParent As TreeNode) As Boolean
         On Error GoTo LocalErrorHandler
 
         ' ■　サイト型リストアクセス
 
         Dim listsService As New ListService.Lists
-        Dim guidWeb As Guid
-        Dim adate As System.Xml.XmlNode
-        Dim webs As System.Xml.XmlNode
+        Dim xmlWeb As System.Xml.XmlNode
+        Dim xmlData As System.Xml.XmlNode
         Dim result As System.Xml.XmlNode
         Dim query As System.Xml.XmlNode
         Dim viewFields As System.Xml.XmlNode
@@ -443,13 +428,12 @@ LocalErrorHandler:
         Dim xmlNode2 As System.Xml.XmlNode
         Dim xmlNodeList2 As System.Xml.XmlNodeList
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
         Dim xmlDoc As System.Xml.XmlDocument
         Dim nodeSites As TreeNode
         Dim i As Integer
         Dim vURL As String
         Dim ipos, ipos2 As Integer
-        Dim stitle As String
 
         Dim bRet As Boolean
         'サービス　エリアのリスト名
@@ -470,12 +454,12 @@ LocalErrorHandler:
                              "</queryOptions>"
 
         ' ■　エリアサービス取得
-        Dim AreasService = New WebsService.Webs
-        AreasService.Url = nodParent.Tag & "/_vti_bin/Webs.asmx"
-        AreasService.Credentials = Me.ServerClass.NetCredentials
-        AreasService.PreAuthenticate = True
+        Dim webService = New WebsService.Webs
+        webService.Url = nodParent.Tag & "/_vti_bin/Webs.asmx"
+        webService.Credentials = Me.ServerClass.NetCredentials
+        webService.PreAuthenticate = True
         ' The web's Title is used as the list name for the SiteDirectory query below.
-        adate = AreasService.GetWeb(nodParent.Tag)
+        xmlWeb = webService.GetWeb(nodParent.Tag)
 
 
         listsService.Url = nodParent.Tag & "/SiteDirectory/_vti_bin/lists.asmx"
@@ -486,8 +470,8 @@ LocalErrorHandler:
         ' Same fallback as in AddSites: if the list query fails, the function returns False and no
         ' Sites folder is added.
         On Error GoTo L0
-        result = listsService.GetListItems(adate.Attributes.ItemOf("Title").Value, Nothing, query, viewFields, Nothing, queryOptions)
-        nodeSites.Text = adate.Attributes.ItemOf("Title").Value
+        result = listsService.GetListItems(xmlWeb.Attributes.ItemOf("Title").Value, Nothing, query, viewFields, Nothing, queryOptions)
+        nodeSites.Text = xmlWeb.Attributes.ItemOf("Title").Value
         bRet = True
 L0:
         If bRet = False Then
@@ -496,8 +480,8 @@ L0:
 
         On Error GoTo LocalErrorHandler
 
-        webs = result.SelectSingleNode("*")
-        xmlNodeList2 = webs.SelectNodes("*")
+        xmlData = result.SelectSingleNode("*")
+        xmlNodeList2 = xmlData.SelectNodes("*")
 
         For Each xmlNode2 In xmlNodeList2
             nodSub = New TreeNode(xmlNode2.Attributes.ItemOf("ows_SiteTitle").Value, 2, 2)
@@ -526,8 +510,8 @@ L0:
                     i = i + 1
                     nodeSites.Nodes.Add(nodSub)
 
-                    nodSubParent = New TreeNode("", 0, 0)
-                    nodSub.Nodes.Add(nodSubParent)
+                    nodPlaceholder = New TreeNode("", 0, 0)
+                    nodSub.Nodes.Add(nodPlaceholder)
                 End If
             End If
         Next
@@ -542,18 +526,18 @@ LocalErrorHandler:
 
         Dim xmlNodeList As System.Xml.XmlNodeList
         Dim xmlNode2 As System.Xml.XmlNode
-        Dim vlen, ipos As Integer
+        Dim ipos As Integer
         Dim nodPersonal As TreeNode
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
+        Dim nodPlaceholder As TreeNode
         Dim stTitle As String
-        Dim stLoginname As String
-        Dim istr As Integer
+        Dim stPersonalPath As String
+        Dim i As Integer
         'サービス　エリアのユーザーコレクション取得
 
         nodPersonal = New TreeNode("Personal", 3, 3)
         nodPersonal.Tag = "/personal/"
-        istr = 0
+        i = 0
 
         Dim usergrpservice As New UserGrpService.UserGroup
         Dim xmlNodeUsers As System.Xml.XmlNode
@@ -569,17 +553,17 @@ LocalErrorHandler:
             stTitle = xmlNode2.Attributes.ItemOf("Name").Value
             ' Users for whom GetPersonalPath returns "" have no personal site and are skipped. The
             ' returned path becomes the node's Tag.
-            stLoginname = Me.ServerClass.GetPersonalPath(xmlNode2.Attributes.ItemOf("LoginName").Value)
-            If stLoginname = "" Then
+            stPersonalPath = Me.ServerClass.GetPersonalPath(xmlNode2.Attributes.ItemOf("LoginName").Value)
+            If stPersonalPath = "" Then
                 Continue For
             End If
 
             ' The Personal folder is attached only when the first user with a personal path is
             ' found.
-            If istr = 0 Then
+            If i = 0 Then
                 nodParent.Nodes.Add(nodPersonal)
             End If
-            istr = istr + 1
+            i = i + 1
 
             ipos = InStr(stTitle, "\")
             If ipos > 0 Then
@@ -592,13 +576,13 @@ LocalErrorHandler:
             End If
 
             nodSub = New TreeNode(stTitle, 2, 2)
-            nodSub.Tag = stLoginname
+            nodSub.Tag = stPersonalPath
             nodSub.ToolTipText = nodSub.Tag
 
             nodPersonal.Nodes.Add(nodSub)
 
-            nodSubParent = New TreeNode("", 0, 0)
-            nodSub.Nodes.Add(nodSubParent)
+            nodPlaceholder = New TreeNode("", 0, 0)
+            nodSub.Nodes.Add(nodPlaceholder)
         Next
 
         Return True
@@ -609,13 +593,11 @@ LocalErrorHandler:
     Private Function AddSubSites(ByRef nodParent As TreeNode) As Boolean
         On Error GoTo LocalErrorHandler
 
-        Dim asAreasService As New WebsService.Webs
-        Dim usercoll As System.Xml.XmlNode
-        Dim webda As System.Xml.XmlNodeList
-        Dim istr As Integer
+        Dim webService As New WebsService.Webs
+        Dim xmlWeb As System.Xml.XmlNode
+        Dim xmlWebs As System.Xml.XmlNodeList
         Dim nodSub As TreeNode
-        Dim nodSubParent As TreeNode
-        Dim ipos As Integer
+        Dim nodPlaceholder As TreeNode
         Dim stTitle As String
         Dim webURL As System.Uri
 
@@ -623,23 +605,23 @@ LocalErrorHandler:
 
         ' nodParent.Tag is host-relative here, such as "/sites/team", so the host is put in front
         ' of it.
-        asAreasService.Url = Me.ServerClass.MakeUrlHost() & nodParent.Tag & "/_vti_bin/Webs.asmx"
-        asAreasService.Credentials = Me.ServerClass.NetCredentials
-        asAreasService.PreAuthenticate = True
-        usercoll = asAreasService.GetWebCollection
-        webda = usercoll.SelectNodes("*")
-        For Each usercoll In webda
+        webService.Url = Me.ServerClass.MakeUrlHost() & nodParent.Tag & "/_vti_bin/Webs.asmx"
+        webService.Credentials = Me.ServerClass.NetCredentials
+        webService.PreAuthenticate = True
+        xmlWeb = webService.GetWebCollection
+        xmlWebs = xmlWeb.SelectNodes("*")
+        For Each xmlWeb In xmlWebs
 
-            stTitle = usercoll.Attributes.ItemOf("Title").Value
+            stTitle = xmlWeb.Attributes.ItemOf("Title").Value
             nodSub = New TreeNode(stTitle, 2, 2)
-            webURL = New System.Uri(usercoll.Attributes.ItemOf("Url").Value)
+            webURL = New System.Uri(xmlWeb.Attributes.ItemOf("Url").Value)
 
             nodSub.Tag = webURL.LocalPath
             nodSub.ToolTipText = nodSub.Tag
             nodParent.Nodes.Add(nodSub)
 
-            nodSubParent = New TreeNode("", 0, 0)
-            nodSub.Nodes.Add(nodSubParent)
+            nodPlaceholder = New TreeNode("", 0, 0)
+            nodSub.Nodes.Add(nodPlaceholder)
         Next
 
         Return True
